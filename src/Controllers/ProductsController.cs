@@ -27,7 +27,7 @@ namespace VMWorkshop.Web.Controllers
             IList<Product> allProducts = _repository.GetAll();
             IList<ProductListView> productListing = Mapper.Map<IList<Product>, IList<ProductListView>>(allProducts);
             if (Request.AcceptTypes != null && Request.AcceptTypes.Contains("application/json")) {
-                return Json(productListing);
+                return Json(productListing, JsonRequestBehavior.AllowGet);
             }
             return View(productListing);
         }
@@ -36,7 +36,7 @@ namespace VMWorkshop.Web.Controllers
             Product matchingProduct = _repository.GetProductById(id);
             ProductEditView editView = ProductEditView.ToProductEditView(matchingProduct);
             if (Request.AcceptTypes != null && Request.AcceptTypes.Contains("application/json")) {
-                return Json(editView);
+                return Json(editView, JsonRequestBehavior.AllowGet);
             }
             return View(editView);
         }
