@@ -48,7 +48,7 @@ Partial Public Class WebForms
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents title As Global.System.Web.UI.WebControls.TextBox
+    Protected Shadows title As Global.System.Web.UI.WebControls.TextBox
 
     '''<summary>
     '''rfvTitle control.
