@@ -9,6 +9,7 @@ port=${PORT:-8080}
 fastcgi_port=${FASTCGI_PORT:-$((port + 1))}
 
 dotnet build "$site/App.CSharp.csproj" -nologo -v quiet
+[ -f "$site/App_Data/aspnetdb.sqlite" ] || sqlite3 "$site/App_Data/aspnetdb.sqlite" < "$site/App_Data/aspnetdb.sql"
 
 run=$(mktemp -d)
 trap 'kill $(jobs -p) 2>/dev/null; wait; rm -rf "$run"' EXIT
