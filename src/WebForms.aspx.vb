@@ -48,7 +48,7 @@ Namespace VMWorkshop.Web
 
     Protected Sub Page_PreRender(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreRender
 
-      If Not Page.IsPostBack Then
+      If Not Page.IsPostBack OrElse _vm.IsPersistenceSuccessful Then
         grdProducts.DataSource = _vm.Products
         grdProducts.DataBind()
       End If
