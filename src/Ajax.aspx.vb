@@ -23,8 +23,7 @@ Namespace VMWorkshop.Web
     <WebMethod()> _
     Public Shared Function GetProductById(ByVal productId As Integer) As Domain.ProductEditView
       Dim vmProduct As New AjaxViewModel(New Domain.ProductRepository)
-      Dim view As Domain.ProductEditView = vmProduct.GetProductById(productId)
-      Return view
+      Return vmProduct.GetProductById(productId)
     End Function
 
     <WebMethod()> _
